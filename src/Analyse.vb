@@ -1,0 +1,63 @@
+Public Class Analyse
+
+    Dim settings = New IntraSell_DLL.ClassSettings
+
+    ''' <summary>
+    ''' Node of the product sequence graph: one article, the nodes that follow it, a weight starting
+    ''' at 0, and the document numbers it appeared on.
+    ''' </summary>
+    Class Tuppel
+        Public ArtNr
+        Public Folgt = New List(Of Tuppel)
+        Public Gewichtung = 0
+        Public Rechnungen = New List(Of Integer)
+    End Class
+
+    Private StartTuppel As Tuppel
+
+    Public Sub AnalyseProduktfolgen()
+
+
+        Dim conn As MySql.Data.MySqlClient.MySqlConnection
+        Dim command As MySql.Data.MySqlClient.MySqlCommand
+        conn = New MySql.Data.MySqlClient.MySqlConnection(settings.Read("intrasell_daten_2_ConnectionString"))
+        Debug.Write("Open " & conn.ConnectionString)
+        conn.Open()
+
+        ' Ordering by Nummer keeps all lines of one document next to each other.
+        Dim commandText As String = "select Nummer, ArtNr from `buchVorgang-Artikel` where Typ ='AR' Order by Nummer"
+        command = New MySql.Data.MySqlClient.MySqlCommand(commandText, conn)
+
+        Dim records = IntraSell_DLL.ModuleCommons.OpenRecordsetInMemory(command)
+        For Each d In records.Rows
+            AddToGraph(d("ArtNr"), d("Nummer"))
+        Next
+
+        command.Connection.Close()
+
+    End Sub
+
+    Public Sub AddToGraph(ArtNr, Nummer)
+
+        ' The first row read becomes the start node.
+        If StartTuppel Is Nothing Then
+            StartTuppel = New Tuppel With {.ArtNr = ArtNr}
+
+            StartTuppel.Rechnungen.Add(Nummer)
+
+        Else
+
+            Dim p = StartTuppel
+            While Not p.Folgt Is Nothing
+                If p.Rechnungen.Contains(Nummer) Then
+
+                End If
+                p = p.Folgt
+            End While
+
+        End If
+
+
+    End Sub
+
+End Class
