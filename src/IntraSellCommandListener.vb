@@ -1,8 +1,8 @@
 Public Class IntraSellCommandListener
     Private vorgang As New IntraSell_DLL.IntraSellVorgang
     ''' <summary>
-    ''' Shared, so the handler is attached once per process. Destroy does not reset it, so a later
-    ''' Init cannot attach it again.
+    ''' Shared, so the handler is attached once per process until Destroy detaches it; a later Init
+    ''' attaches it again.
     ''' </summary>
     Private Shared InitDone As Boolean = False
 
@@ -21,6 +21,7 @@ Public Class IntraSellCommandListener
 
     Public Sub Destroy()
         RemoveHandler IntraSell_Net_Base.ModuleGlobal.CommandRequestEvent, AddressOf CommandRequestHandler
+        InitDone = False
 
     End Sub
 

@@ -15,13 +15,3 @@ Module ModuleReportFunktionen
     End Function
 
 End Module
-
-''' <summary>
-''' Report Exception, wird gegeworfen um endgültige Fehler auszugeben!
-''' </summary>
-Public Class ReportException
-    Inherits Exception
-    Public Sub New(msg As String)
-        MyBase.New(msg)
-    End Sub
-End Class
