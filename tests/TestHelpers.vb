@@ -15,21 +15,22 @@ Module TestHelpers
     End Function
 
     Sub Artikel(artNr As Integer, barcode As String)
-        Query("replace into grartikel (ArtNr, Bezeichnung, EAN, Barcode, herstellernr, Preis) values (@p0, @p1, @p2, @p3, 1, 9.9)",
-              artNr, "Artikel " & artNr, "900" & artNr, barcode)
+        Query("replace into lieferantenadressen (idnr, Firma) values (@p0, @p1)", 1, "Herst")
+        Query("replace into grartikel (ArtNr, Bezeichnung, EAN, Barcode, herstellernr, Preis) values (@p0, @p1, @p2, @p3, @p4, @p5)",
+              artNr, "Artikel " & artNr, "900" & artNr, barcode, 1, 9.9)
     End Sub
 
     ''' <summary>A new document typ-nummer (customer 1) without lines.</summary>
     Sub Vorgang(typ As String, nummer As Integer, Optional zustellzeit As String = Nothing, Optional bestaetigt As String = Nothing, Optional system As String = Nothing)
         Query("delete from `buchvorgang-artikel` where Typ=@p0 and Nummer=@p1", typ, nummer)
-        Query("replace into buchvorgang (Typ, Nummer, KundNr, Zustellzeit, ZustellzeitBestaetigt, System) values (@p0, @p1, 1, @p2, @p3, @p4)",
-              typ, nummer, zustellzeit, bestaetigt, system)
-        Query("replace into ofadressen (idnr, Name) values (1, 'Kunde Eins')")
+        Query("replace into buchvorgang (Typ, Nummer, KundNr, Zustellzeit, ZustellzeitBestaetigt, System) values (@p0, @p1, @p2, @p3, @p4, @p5)",
+              typ, nummer, 1, zustellzeit, bestaetigt, system)
+        Query("replace into ofadressen (idnr, Name) values (@p0, @p1)", 1, "Kunde Eins")
     End Sub
 
     Sub Zeile(typ As String, nummer As Integer, artNr As Integer, stk As Integer, Optional referenz As String = Nothing)
-        Query("insert into `buchvorgang-artikel` (Typ, Nummer, ArtNr, Bezeichnung, Stk, Preis, MwSt, Referenz) values (@p0, @p1, @p2, @p3, @p4, 10, 20, @p5)",
-              typ, nummer, artNr, "Zeile " & artNr, stk, referenz)
+        Query("insert into `buchvorgang-artikel` (Typ, Nummer, ArtNr, Bezeichnung, Stk, Preis, MwSt, Referenz) values (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7)",
+              typ, nummer, artNr, "Zeile " & artNr, stk, 10, 20, referenz)
     End Sub
 
     ReadOnly PdfFolder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
