@@ -13,7 +13,7 @@ Public Class Analyse
         Public Rechnungen = New List(Of Integer)
     End Class
 
-    Private StartTuppel As Tuppel
+    Public StartTuppel As Tuppel
 
     Public Sub AnalyseProduktfolgen()
 
@@ -47,13 +47,31 @@ Public Class Analyse
 
         Else
 
+            ' Walk along the followers that already carry this document's Nummer to the last node
+            ' of this document, the start node itself where none does.
             Dim p = StartTuppel
-            While Not p.Folgt Is Nothing
-                If p.Rechnungen.Contains(Nummer) Then
-
-                End If
-                p = p.Folgt
+            Dim naechster = StartTuppel
+            While Not naechster Is Nothing
+                p = naechster
+                naechster = Nothing
+                For Each t As Tuppel In p.Folgt
+                    If t.Rechnungen.Contains(Nummer) Then
+                        naechster = t
+                    End If
+                Next
             End While
+            ' Among that node's followers, the node of this ArtNr (a new one where there is none)
+            ' gains weight and this document's Nummer.
+            Dim folger As Tuppel = Nothing
+            For Each t As Tuppel In p.Folgt
+                If t.ArtNr = ArtNr Then folger = t
+            Next
+            If folger Is Nothing Then
+                folger = New Tuppel With {.ArtNr = ArtNr}
+                p.Folgt.Add(folger)
+            End If
+            folger.Gewichtung += 1
+            folger.Rechnungen.Add(Nummer)
 
         End If
 
