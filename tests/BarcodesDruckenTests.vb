@@ -19,11 +19,15 @@ Public Class BarcodesDruckenTests
         Return New IntraSellVorgangCommand With {.command = IntraSellCommands.DRUCKE_BARCODE, .Typ = "LI", .Nummer = nummer}
     End Function
 
-    ''' <summary>Opens the window of document LI-nummer by command, with the printer "PDF".</summary>
+    ''' <summary>
+    ''' Opens the window of document LI-nummer by command, with the printer "PDF" and whatever an
+    ''' earlier test stored for "nach Drucken schliessen" unticked.
+    ''' </summary>
     Private Function Open(nummer As Integer) As BarcodesDrucken
         ModuleGlobal.RaiseCommandRequest(Command(nummer))
         Dim form = OpenForm(Of BarcodesDrucken)()
         Find(Of ComboBox)(form, "cbPrinterName").Text = "PDF"
+        Find(Of CheckBox)(form, "chkSchliessenNachDrucken").Checked = False
         Return form
     End Function
 
