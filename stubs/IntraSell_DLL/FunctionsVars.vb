@@ -4,6 +4,10 @@ Public Module FunctionsVars
     Private Function ReadVar(name As String) As Object
         Dim cmd As New MySqlCommand("select Wert from vars where Name=@Name")
         cmd.Parameters.AddWithValue("Name", name)
+        Return FirstValue(cmd)
+    End Function
+
+    Private Function FirstValue(cmd As MySqlCommand) As Object
         Dim table = OpenRecordsetInMemory(cmd)
         If table.Rows.Count = 0 Then Return Nothing
         Return table.Rows(0)(0)
@@ -19,8 +23,9 @@ Public Module FunctionsVars
     End Function
 
     Public Function VarValue_Default(name As String, defaultValue As String) As String
-        If Not ExistsVarValue(name) Then Return defaultValue
-        Return VarValue(name)
+        Dim value = ReadVar(name)
+        If value Is Nothing Then Return defaultValue
+        Return String.Format("{0}", value)
     End Function
 
     Public Function VarValueBool(name As String) As Boolean
@@ -40,8 +45,6 @@ Public Module FunctionsVars
 
     ''' <summary>The first column of the first row, Nothing where there is none.</summary>
     Public Function FirstRow(sql As String) As Object
-        Dim table = OpenRecordsetInMemory(New MySqlCommand(sql))
-        If table.Rows.Count = 0 Then Return Nothing
-        Return table.Rows(0)(0)
+        Return FirstValue(New MySqlCommand(sql))
     End Function
 End Module

@@ -11,6 +11,7 @@ Public Delegate Function CreateStreamCallback(name As String, extension As Strin
 Public Class LocalReport
     Private resourceName As String
     Private resourceAssembly As Assembly
+    Private definition As XDocument
     Private ReadOnly values As New Dictionary(Of String, String)
 
     Public Property EnableExternalImages As Boolean
@@ -25,14 +26,18 @@ Public Class LocalReport
         Set(value As String)
             resourceName = value
             resourceAssembly = Assembly.GetCallingAssembly()
+            definition = Nothing
         End Set
     End Property
 
+    ''' <summary>The template, read once for each ReportEmbeddedResource.</summary>
     Private Function Template() As XDocument
+        If definition IsNot Nothing Then Return definition
         Dim stream = resourceAssembly?.GetManifestResourceStream(resourceName)
         If stream Is Nothing Then Throw New InvalidOperationException("The report definition '" & resourceName & "' has not been specified")
         Using stream
-            Return XDocument.Load(stream)
+            definition = XDocument.Load(stream)
+            Return definition
         End Using
     End Function
 
