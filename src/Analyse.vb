@@ -28,12 +28,15 @@ Public Class Analyse
         Dim commandText As String = "select Nummer, ArtNr from `buchVorgang-Artikel` where Typ ='AR' Order by Nummer"
         command = New MySql.Data.MySqlClient.MySqlCommand(commandText, conn)
 
-        Dim records = IntraSell_DLL.ModuleCommons.OpenRecordsetInMemory(command)
-        For Each d In records.Rows
-            AddToGraph(d("ArtNr"), d("Nummer"))
-        Next
+        Try
+            Dim records = IntraSell_DLL.ModuleCommons.OpenRecordsetInMemory(command)
+            For Each d In records.Rows
+                AddToGraph(d("ArtNr"), d("Nummer"))
+            Next
 
-        command.Connection.Close()
+        Finally
+            command.Connection.Close()
+        End Try
 
     End Sub
 

@@ -58,7 +58,9 @@ Public Class BarcodesDrucken
             For Each xrow In datTable.Rows
                 Dim row As dsArtikelBarcodes.ArtikelChargenRow = DsArtikelBarcodes.ArtikelChargen.NewRow()
                 row.ArtNr = xrow("ArtNr")
-                row.EAN = xrow("EAN")
+                If Not IsDBNull(xrow("EAN")) Then
+                    row.EAN = xrow("EAN")
+                End If
                 row.Bezeichnung = xrow("Bezeichnung")
                 row.Stk = xrow("Stk")
                 If Not IsDBNull(xrow("Barcode")) Then
@@ -89,7 +91,7 @@ Public Class BarcodesDrucken
                 ' Only rows whose Drucken checkbox is set are printed.
                 Select Case row.Drucken
                     Case "True"
-                        Dim locReport = ReportViewer.ShowReportArtikelEtikette(row.ArtNr, Nothing, FunctionsDB.GetConnString, "ArtikelChargenNr_57x19.rdlc")
+                        Dim locReport = ReportViewer.ShowReportArtikelEtikette(row.ArtNr, Nothing, FunctionsDB.GetConnString, Me.cbVorlage.Text)
                         If Me.chkVorschau.Checked Then
                             ' In preview mode the quantity is not applied; the viewer is shown
                             ' once per checked row.
@@ -145,7 +147,7 @@ Public Class BarcodesDrucken
                 Dim sql As String = "update grArtikel set Barcode=@Barocde
                           where ArtNr=@ArtNr"
                 Dim cmd1 As New MySql.Data.MySqlClient.MySqlCommand(sql)
-                cmd1.Parameters.AddWithValue("Barocde", row.Barcode)
+                cmd1.Parameters.AddWithValue("Barocde", row("Barcode"))
                 cmd1.Parameters.AddWithValue("ArtNr", row.ArtNr)
 
                 '-----------------------------------------------------------------
@@ -196,7 +198,7 @@ Public Class BarcodesDrucken
         ' The pattern means four digits followed by two non-whitespace characters, e.g. "2301AB"
         ' shows green and "230AB" or "2301 AB" shows red.
         Dim pattern = "^\d\d\d\d\S\S$"
-        Dim res As Match = Regex.Match(val, pattern, RegexOptions.IgnoreCase)
+        Dim res As Match = Regex.Match(Convert.ToString(val), pattern, RegexOptions.IgnoreCase)
         Return res.Success
     End Function
 

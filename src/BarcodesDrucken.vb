@@ -68,7 +68,9 @@ ORDER BY va.Id"
             For Each row As DataRow In pRS.Rows
                 Dim newRow As dsArtikelBarcodes.ArtikelChargenRow = DsArtikelBarcodes.ArtikelChargen.NewRow()
                 newRow.ArtNr = row("ArtNr")
-                newRow.EAN = row("EAN")
+                If Not (IsDBNull(row("EAN"))) Then
+                    newRow.EAN = row("EAN")
+                End If
                 newRow.Bezeichnung = row("Bezeichnung")
                 newRow.Stk = row("Stk")
                 If Not (IsDBNull(row("Barcode"))) Then
@@ -97,11 +99,10 @@ ORDER BY va.Id"
             'Jede Zeile durchgehen
             For Each row As dsArtikelBarcodes.ArtikelChargenRow In rows
                 Select Case row.Drucken
-                    ' Only rows whose Drucken is the text "True" print. This path always uses the
-                    ' 57x19 template, while the one-line print takes cbVorlage.
+                    ' Only rows whose Drucken is the text "True" print, with the template of cbVorlage.
                     Case "True"
                         'Bericht aus Vorlage erstellen
-                        Dim report As LocalReport = ReportViewer.ShowReportArtikelEtikette(row.ArtNr, Nothing, FunctionsDB.GetConnString(), "ArtikelChargenNr_57x19.rdlc")
+                        Dim report As LocalReport = ReportViewer.ShowReportArtikelEtikette(row.ArtNr, Nothing, FunctionsDB.GetConnString(), Me.cbVorlage.Text)
                         If chkVorschau.Checked Then
                             ReportViewer.Show()
                         Else
@@ -158,14 +159,14 @@ ORDER BY va.Id"
                 Dim sql As String = "update grArtikel set Barcode=@Barcode
                           where ArtNr=@ArtNr"
                 Dim cmd As New MySqlCommand(sql)
-                cmd.Parameters.AddWithValue("Barcode", row.Barcode)
+                cmd.Parameters.AddWithValue("Barcode", row("Barcode"))
                 cmd.Parameters.AddWithValue("ArtNr", row.ArtNr)
                 ModuleCommons.RunSQL(cmd)
                 'update statement in buchVorgang-Artikel aufbauen
                 Dim sql2 As String = "update `buchVorgang-Artikel` set Referenz=@Referenz
                           where ArtNr=@ArtNr and Typ=@Typ and Nummer=@Nummer"
                 Dim cmd2 As New MySqlCommand(sql2)
-                cmd2.Parameters.AddWithValue("Referenz", row.Barcode)
+                cmd2.Parameters.AddWithValue("Referenz", row("Barcode"))
                 cmd2.Parameters.AddWithValue("ArtNr", row.ArtNr)
                 cmd2.Parameters.AddWithValue("Typ", Me.Typ)
                 cmd2.Parameters.AddWithValue("Nummer", Me.Nummer)
@@ -198,7 +199,7 @@ ORDER BY va.Id"
             ' the columns moves the coloring.
             If e.ColumnIndex = 4 Then
                 Dim Daten As Object = e.Value
-                If Not IstGueltigeChargennummer(Daten) Then
+                If Not IstGueltigeChargennummer(Convert.ToString(Daten)) Then
                     'Farbe ändern
                     e.CellStyle.ForeColor = Color.Red
                 Else

@@ -36,10 +36,12 @@ Public Class BarcodesDruckenTests
         Artikel(9101, "2301AB")
         Artikel(9102, Nothing)
         Artikel(9103, "AB1")
+        Query("delete from grartikel where ArtNr=@p0", 9104)
         Vorgang("LI", 91)
         Zeile("LI", 91, 9101, 1)
         Zeile("LI", 91, 9102, 2)
         Zeile("LI", 91, 9103, 1)
+        Zeile("LI", 91, 9104, 1)
 
         Dim form = Open(91)
         Assert.Equal("LI-91", Find(Of Label)(form, "lblVorgangTypNr").Text)
@@ -49,7 +51,7 @@ Public Class BarcodesDruckenTests
         Dim lines = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))).ToList()
         Dim unused = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(4).FormattedValue).ToList()
 
-        Assert.Equal({"9101 9009101 Zeile 9101 Herst 2301AB 1 True", "9102 9009102 Zeile 9102 Herst  2 True", "9103 9009103 Zeile 9103 Herst AB1 1 False"}, lines)
+        Assert.Equal({"9101 9009101 Zeile 9101 Herst 2301AB 1 True", "9102 9009102 Zeile 9102 Herst  2 True", "9103 9009103 Zeile 9103 Herst AB1 1 False", "9104  Zeile 9104   1 True"}, lines)
         Assert.Equal(Color.Green, colours(0))
         Assert.Equal(Color.Red, colours(2))
         Assert.Contains("CommandRequestHandler cmd: Typ=LI;Nummer=91;command=DRUCKE_BARCODE", LogText())
@@ -112,12 +114,15 @@ Public Class BarcodesDruckenTests
         Dim form = Open(95)
         Find(Of CheckBox)(form, "chkVorschau").Checked = True
         Find(Of CheckBox)(form, "chkSchliessenNachDrucken").Checked = True
+        Find(Of ComboBox)(form, "cbVorlage").Text = "ArtikelPreis.rdlc"
         Dim before = PdfCount()
 
         Find(Of Button)(form, "ButtonDrucken").PerformClick()
 
         Assert.True(form.IsDisposed)
-        Assert.NotNull(Find(Of Control)(OpenForm(Of ReportViewer)(), "ReportViewer1").BackgroundImage)
+        Dim viewer = Find(Of Microsoft.Reporting.WinForms.ReportViewer)(OpenForm(Of ReportViewer)(), "ReportViewer1")
+        Assert.NotNull(viewer.BackgroundImage)
+        Assert.Equal("IntraSell_Net_Reports.ArtikelPreis.rdlc", viewer.LocalReport.ReportEmbeddedResource)
         Assert.Equal(0, NewPdfs(before, 0))
     End Sub
 
@@ -141,18 +146,20 @@ Public Class BarcodesDruckenTests
     <Fact>
     Sub BarcodesSpeichern_WritesEachBarcodeToTheArticleAndItsLines()
         Artikel(9121, "0000XX")
+        Artikel(9122, Nothing)
         Vorgang("LI", 97)
+        Zeile("LI", 97, 9122, 1)
         Zeile("LI", 97, 9121, 1)
         Zeile("LI", 97, 9121, 2)
         Dim form = Open(97)
         Dim grid = Find(Of DataGridView)(form, "dgvPositionen")
-        grid.Rows(0).Cells(4).Value = "2412CD"
         grid.Rows(1).Cells(4).Value = "2412CD"
+        grid.Rows(2).Cells(4).Value = "2412CD"
 
         Find(Of Button)(form, "ButtonBarcodesÜbernehmen").PerformClick()
 
         Assert.Equal("2412CD", Query("select Barcode from grartikel where ArtNr=@p0", 9121).Rows(0)(0))
-        Assert.Equal({"2412CD", "2412CD"}, Query("select Referenz from `buchvorgang-artikel` where Typ=@p0 and Nummer=@p1", "LI", 97).Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+        Assert.Equal({DBNull.Value, "2412CD", "2412CD"}, Query("select Referenz from `buchvorgang-artikel` where Typ=@p0 and Nummer=@p1 order by Id", "LI", 97).Rows.Cast(Of DataRow).Select(Function(r) r(0)))
         Assert.Equal(Color.Green, Find(Of Button)(form, "ButtonBarcodesÜbernehmen").ForeColor)
     End Sub
 
