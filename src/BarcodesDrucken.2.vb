@@ -177,11 +177,9 @@ Public Class BarcodesDrucken
 
     End Sub
 
-    Private Sub DataGridView1_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgvPositionen.CellFormatting
+    Private Sub dgvPositionen_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles dgvPositionen.CellFormatting
         Try
-            ' Index 4 is the Barcode column, given the AddRange order in the designer. Reordering
-            ' the columns moves this colouring to another column.
-            If e.ColumnIndex = 4 Then
+            If e.ColumnIndex = Me.Barcode.Index Then
                 Dim val = e.Value
                 If Not IstGueltigeChargennummer(val) Then
                     e.CellStyle.ForeColor = Color.Red

@@ -193,11 +193,9 @@ ORDER BY va.Id"
     ''' <summary>
     ''' Exceptions are swallowed, so a cell that cannot be checked keeps its default color.
     ''' </summary>
-    Private Sub DataGridView1_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgvPositionen.CellFormatting
+    Private Sub dgvPositionen_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgvPositionen.CellFormatting
         Try
-            ' Index 4 is the Barcode column in the column order set in the designer. Reordering
-            ' the columns moves the coloring.
-            If e.ColumnIndex = 4 Then
+            If e.ColumnIndex = Me.Barcode.Index Then
                 Dim Daten As Object = e.Value
                 If Not IstGueltigeChargennummer(Convert.ToString(Daten)) Then
                     'Farbe ändern
