@@ -47,9 +47,9 @@ Public Class BarcodesDruckenTests
         Assert.Equal("LI-91", Find(Of Label)(form, "lblVorgangTypNr").Text)
         Dim grid = Find(Of DataGridView)(form, "dgvPositionen")
         Dim colours As New List(Of Color)
-        AddHandler grid.CellFormatting, Sub(s, e) If e.ColumnIndex = 4 Then colours.Add(e.CellStyle.ForeColor)
+        AddHandler grid.CellFormatting, Sub(s, e) If e.ColumnIndex = grid.Columns("Barcode").Index Then colours.Add(e.CellStyle.ForeColor)
         Dim lines = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join(" ", r.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value))).ToList()
-        Dim unused = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(4).FormattedValue).ToList()
+        Dim unused = grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("Barcode").FormattedValue).ToList()
 
         Assert.Equal({"9101 9009101 Zeile 9101 Herst 2301AB 1 True", "9102 9009102 Zeile 9102 Herst  2 True", "9103 9009103 Zeile 9103 Herst AB1 1 False", "9104  Zeile 9104   1 True"}, lines)
         Assert.Equal(Color.Green, colours(0))
