@@ -76,7 +76,7 @@ ORDER BY va.Id"
                 If Not (IsDBNull(row("Barcode"))) Then
                     ' Drucken holds the text "True" or "False". A barcode of 3 characters or fewer
                     ' is left unticked, e.g. "AB1" gives "False" and "2301AB" gives "True".
-                    newRow.Drucken = CType((CType(row("Barcode"), String).Length > 3), String)
+                    newRow.Drucken = CType(row("Barcode"), String).Length > 3
                     newRow.Barcode = row("Barcode")
                 Else
                     ' A line with no barcode at all is ticked for printing.
@@ -107,10 +107,9 @@ ORDER BY va.Id"
                             ReportViewer.Show()
                         Else
                             'Report gleich drucken und zwar für das Angegebene Stk
-                            Dim Stk As Integer = row.Stk
                             ' One print call per piece. Stk 3 gives three labels, and Stk 0 or
                             ' less gives none. The preview is shown once, whatever Stk is.
-                            For i As Integer = 1 To Stk
+                            For i As Integer = 1 To row.Stk
                                 ReportPrinter.PrintReportDirekt(report, "Etiketten", cbPrinterName.Text, True)
                             Next
                         End If
@@ -128,7 +127,7 @@ ORDER BY va.Id"
     Private Sub ButtonDruckenEineZeile_Click(sender As Object, e As EventArgs) Handles ButtonDruckenEineZeile.Click
         Try
             'Aktuell ausgewählte Datenzeile auslesen
-            Dim row As dsArtikelBarcodes.ArtikelChargenRow = CType(CType(Me.ArtikelChargenBindingSource.Current, DataRowView).Row, dsArtikelBarcodes.ArtikelChargenRow)
+            Dim row As dsArtikelBarcodes.ArtikelChargenRow = CType(Me.ArtikelChargenBindingSource.Current, DataRowView).Row
             If Not row Is Nothing Then
                 'Bericht aus Vorlage erstellen
                 Dim report As LocalReport = ReportViewer.ShowReportArtikelEtikette(row.ArtNr, Nothing, FunctionsDB.GetConnString(), Me.cbVorlage.Text)
@@ -196,8 +195,7 @@ ORDER BY va.Id"
     Private Sub dgvPositionen_CellFormatting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dgvPositionen.CellFormatting
         Try
             If e.ColumnIndex = Me.Barcode.Index Then
-                Dim Daten As Object = e.Value
-                If Not IstGueltigeChargennummer(Convert.ToString(Daten)) Then
+                If Not IstGueltigeChargennummer(Convert.ToString(e.Value)) Then
                     'Farbe ändern
                     e.CellStyle.ForeColor = Color.Red
                 Else
@@ -211,9 +209,7 @@ ORDER BY va.Id"
     Private Function IstGueltigeChargennummer(val As String) As Boolean
         ' Matches exactly four digits followed by two non-whitespace characters, e.g. "2301AB" but
         ' not "2301A".
-        Dim reg = "^\d\d\d\d\S\S$"
-        Dim match As Match = Regex.Match(val, reg, RegexOptions.IgnoreCase)
-        Return match.Success
+        Return Regex.Match(val, "^\d\d\d\d\S\S$", RegexOptions.IgnoreCase).Success
     End Function
 
     ''' <summary>

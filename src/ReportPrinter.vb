@@ -84,7 +84,7 @@ Public Class ReportPrinter
         If Not btrKopf.IsZustellzeitNull Then
             Zustellzeit = btrKopf.Zustellzeit
             ' "n/a" is printed without the prefix.
-            If Zustellzeit <> "n/a" Then Zustellzeit = "Zustellzeit " & Zustellzeit.ToString
+            If Zustellzeit <> "n/a" Then Zustellzeit = "Zustellzeit " & Zustellzeit
         End If
         localReport.SetParameters(New Microsoft.Reporting.WinForms.ReportParameter("Zustellzeit", Zustellzeit))
         Dim ZustellzeitBestaetig As String = ""
